@@ -1,0 +1,32 @@
+Option Strict On
+Option Explicit On
+
+Namespace My.Resources
+
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+    Friend Module Resources
+
+        Private resourceMan As Global.System.Resources.ResourceManager
+
+        Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
+            Get
+                If resourceMan Is Nothing Then
+                    resourceMan = New Global.System.Resources.ResourceManager("MelreTo.Resources", GetType(Resources).Assembly)
+                End If
+                Return resourceMan
+            End Get
+        End Property
+
+        Friend ReadOnly Property Mais() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("Mais"), System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property PastaProcura() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("PastaProcura"), System.Drawing.Bitmap)
+            End Get
+        End Property
+    End Module
+End Namespace

@@ -14,4 +14,4 @@ trap 'kill $sql 2>/dev/null' EXIT
 for _ in $(seq 100); do (: </dev/tcp/127.0.0.1/14330) 2>/dev/null && break; sleep 0.1; done
 cd run
 export XDG_DATA_HOME="$PWD/settings" MELRETO_OUTBOX="$PWD/Outbox"
-if [ -n "${DISPLAY:-}" ]; then mono ../src/bin/Debug/net48/MelreTo.exe; else xvfb-run -a mono ../src/bin/Debug/net48/MelreTo.exe; fi
+if [ -n "${DISPLAY:-}" ]; then mono ../src/bin/Debug/net48/MelreTo.exe; else xvfb-run -a -s -noreset mono ../src/bin/Debug/net48/MelreTo.exe; fi

@@ -194,7 +194,7 @@ Public Class Form1
             End While
             ler.Close()
 
-            ' True as soon as one line was read, even if the later fields kept their old saved
+            ' True as soon as one line was read, even if the later fields kept their earlier
             ' values.
             If tentativa > 0 Then
                 Return True

@@ -14,49 +14,12 @@ Namespace My
             End Get
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), _
-         Global.System.Configuration.DefaultSettingValueAttribute("")> _
-        Public Property Local_Servidor() As String
-            Get
-                Return CType(Me("Local_Servidor"), String)
-            End Get
-            Set(value As String)
-                Me("Local_Servidor") = value
-            End Set
-        End Property
-
-        <Global.System.Configuration.UserScopedSettingAttribute(), _
-         Global.System.Configuration.DefaultSettingValueAttribute("")> _
-        Public Property Nome_Banco() As String
-            Get
-                Return CType(Me("Nome_Banco"), String)
-            End Get
-            Set(value As String)
-                Me("Nome_Banco") = value
-            End Set
-        End Property
-
-        <Global.System.Configuration.UserScopedSettingAttribute(), _
-         Global.System.Configuration.DefaultSettingValueAttribute("")> _
-        Public Property Usuario_Banco() As String
-            Get
-                Return CType(Me("Usuario_Banco"), String)
-            End Get
-            Set(value As String)
-                Me("Usuario_Banco") = value
-            End Set
-        End Property
-
-        <Global.System.Configuration.UserScopedSettingAttribute(), _
-         Global.System.Configuration.DefaultSettingValueAttribute("")> _
-        Public Property Senha_Banco() As String
-            Get
-                Return CType(Me("Senha_Banco"), String)
-            End Get
-            Set(value As String)
-                Me("Senha_Banco") = value
-            End Set
-        End Property
+        ' The database access is read from the encrypted access file at each start and held in
+        ' memory only, so that Save never writes it to the user settings file in plain text.
+        Public Property Local_Servidor As String = ""
+        Public Property Nome_Banco As String = ""
+        Public Property Usuario_Banco As String = ""
+        Public Property Senha_Banco As String = ""
 
         <Global.System.Configuration.UserScopedSettingAttribute(), _
          Global.System.Configuration.DefaultSettingValueAttribute("")> _

@@ -14,6 +14,10 @@ Public Class BancoTests
         Assert.Equal("Conectado", janela.lblConexao.Text)
         Assert.Equal(Drawing.Color.Blue, janela.lblConexao.ForeColor)
         Assert.Equal("Razao - CNPJ", janela.lblRasaoEmpresa.Text)
+        MelreTo.My.MySettings.Default.Save()
+        Dim configuracoes = Directory.GetFiles(Environment.GetEnvironmentVariable("XDG_DATA_HOME"), "user.config", SearchOption.AllDirectories)
+        Assert.NotEmpty(configuracoes)
+        Assert.All(configuracoes, Sub(f) Assert.DoesNotContain("Senha#2026", File.ReadAllText(f)))
     End Sub
 
     <Fact>

@@ -105,6 +105,7 @@ FROM tblEmail_a_Enviar WHERE Situacao='Aguardando'
                 daProduto.Fill(DaTable_produto, "tblEmail_a_Enviar")
                 Conetar_banco_Emails.Close()
             Catch ex As Exception
+                Conetar_banco_Emails.Close()
                 check_Emails = ""
                 Return False
             End Try
@@ -223,15 +224,18 @@ FROM tblEmail_a_Enviar WHERE Situacao='Aguardando'
                         daProduto2.Fill(DaTable_produto2, nome_Tabela)
                         Conetar_banco.Close()
                     Catch ex As Exception
+                        ' The entry stays Aguardando and the run goes on with the next one.
+                        Conetar_banco.Close()
+                        Continue For
                     End Try
                     Dim controle As Integer = 0
                     For I = 0 To DaTable_produto2.Tables(nome_Tabela).Rows.Count - 1
                         Dim campo_cod_xxxx As String =
                                 DaTable_produto2.Tables(nome_Tabela).Rows(I).Item(Campo_Tabela)
                         Dim Nome_Correspondencia As String =
-                                DaTable_produto2.Tables(nome_Tabela).Rows(I).Item(Nome_Campo_nome)
+                                DaTable_produto2.Tables(nome_Tabela).Rows(I).Item(Nome_Campo_nome).ToString
                         Dim Nome_Campo_Email_email As String =
-                                DaTable_produto2.Tables(nome_Tabela).Rows(I).Item(Nome_Campo_Email)
+                                DaTable_produto2.Tables(nome_Tabela).Rows(I).Item(Nome_Campo_Email).ToString
 
                         controle = controle + 1
                         ' Rows with a blank address are skipped without trying to send.

@@ -48,7 +48,7 @@ Public Class BancoTests
         Next
         Banco("INSERT INTO tblSoftwereHouse (Cod, NomeFantasia, Email) VALUES (1, 'Casa', 'casa@soft.com')")
         Banco("INSERT INTO tblFuncionario (Cod, NomeFuncionario, Email, Permissao, Situacao) VALUES (1, 'Ana', 'ana@x.com', 'Gerente', 'Ativo'), (2, 'Bia', 'bia@x.com', 'Caixa', 'Ativo'), (3, 'Caio', 'caio@x.com', 'Caixa', 'Inativo'), (4, 'Duda', '', 'Caixa', 'Ativo')")
-        Banco("INSERT INTO tblCliente (Cod, NomeCliente, EmailCliente) VALUES (7, 'Sete', 'sete@cli.com'), (8, 'Oito', '')")
+        Banco("INSERT INTO tblCliente (Cod, NomeCliente, EmailCliente) VALUES (7, 'Sete', 'sete@cli.com'), (8, 'Oito', ''), (9, NULL, 'nove@cli.com'), (10, 'Dez', NULL)")
         Banco("INSERT INTO tblEmail_a_Enviar (id, Tipo_Uso, assunto_Email, Mensagem_Email, Selecionar_Email, Funcao, Cod_cliente, Situacao, arquivoAnexo, EmailDestino) VALUES " &
               "(1, 'U', 'S1', 'M1', 'SoftwareHouse', '', '', 'Aguardando', '" & a & vbCrLf & b & "', NULL), " &
               "(2, 'U', 'S2', 'M2', 'Funcao', 'Todos', '', 'Aguardando', NULL, NULL), " &
@@ -56,21 +56,23 @@ Public Class BancoTests
               "(4, 'U', 'S4', 'M4', 'Cliente', '', '7', 'Aguardando', NULL, NULL), " &
               "(5, 'U', 'S5', 'M5', 'Cliente', '', '7', 'Aguardando', NULL, 'outro@cli.com'), " &
               "(6, 'U', 'S6', '" & longa & "', 'Outro', '', '', 'Aguardando', NULL, 'direto@x.com'), " &
-              "(7, 'U', 'S7', 'M7', 'Cliente', '', '8', 'Aguardando', NULL, NULL)")
+              "(7, 'U', 'S7', 'M7', 'Cliente', '', '8', 'Aguardando', NULL, NULL), " &
+              "(8, 'U', 'S8', 'M8', 'Cliente', '', '10', 'Aguardando', NULL, NULL), " &
+              "(9, 'U', 'S9', 'M9', 'Cliente', '', '9', 'Aguardando', NULL, NULL)")
         Dim pontos = janela.lblOperacao.Text
         Disparar(janela, "ConfeririEmail_Tick")
         Assert.NotEqual(pontos, janela.lblOperacao.Text)
         Dim mails = Enviados()
         Dim destinos = mails.Select(Function(m) m.Split(vbLf(0))(0) & " " & m.Split(vbLf(0))(2)).OrderBy(Function(d) d)
         Assert.Equal({"To: ana@x.com Subject: S2", "To: bia@x.com Subject: S2", "To: bia@x.com Subject: S3", "To: casa@soft.com Subject: S1",
-                      "To: direto@x.com Subject: S6", "To: outro@cli.com Subject: S5", "To: sete@cli.com Subject: S4"}, destinos)
+                      "To: direto@x.com Subject: S6", "To: nove@cli.com Subject: S9", "To: outro@cli.com Subject: S5", "To: sete@cli.com Subject: S4"}, destinos)
         Assert.All(mails, Sub(m) Assert.Contains(vbLf & "Envio automatico do sistema" & vbLf, m))
         Assert.All(mails, Sub(m) Assert.EndsWith(vbLf & "Empresa: Razao", m))
         Dim softwareHouse = mails.Single(Function(m) m.Contains("Subject: S1"))
         Assert.Contains("Attachment: Razao <" & a & ">" & vbLf & "Attachment: Razao <" & b & ">", softwareHouse)
         Assert.Contains(vbLf & longa & vbLf & "..." & vbLf, mails.Single(Function(m) m.Contains("Subject: S6")))
-        For id = 1 To 7
-            Assert.Equal(If(id = 7, "Aguardando", "Enviado"), Banco("SELECT Situacao FROM tblEmail_a_Enviar WHERE id = " & id))
+        For id = 1 To 9
+            Assert.Equal(If(id = 7 OrElse id = 8, "Aguardando", "Enviado"), Banco("SELECT Situacao FROM tblEmail_a_Enviar WHERE id = " & id))
         Next
     End Sub
 End Class

@@ -14,7 +14,7 @@ Module IniciarSQL
     Dim incluindo As Boolean
     Dim strCmdSalvar As String
 
-    Dim mySC As ServiceController
+    Dim mySC As New ServiceController("MSSQLSERVER")
 
     Public Function teste()
         If (mySC.Status.Equals(ServiceControllerStatus.Stopped) Or mySC.Status.Equals(ServiceControllerStatus.StopPending)) Then
@@ -41,8 +41,8 @@ Module IniciarSQL
         Dim myService As ServiceController
         myService = New ServiceController("MSSQLSERVER")
 
-        ' Stopped or StopPending leads to Start. Any other status, including StartPending or
-        ' Paused, leads to Stop.
+        ' Stopped or StopPending leads to Start. Any other status, including Running or
+        ' StartPending, leaves the service as it is.
         If (myService.Status.Equals(ServiceControllerStatus.Stopped) Or myService.Status.Equals(ServiceControllerStatus.StopPending)) Then
             ' Start the service if the current status is stopped.
             myService.Start()
@@ -51,8 +51,7 @@ Module IniciarSQL
 
         Else
 
-            ' Stop the service if its status is not set to "Stopped".
-            myService.Stop()
+            ' The service is not stopped, so it is left as it is.
 
             MsgBox("Start")
 

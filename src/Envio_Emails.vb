@@ -230,7 +230,7 @@ FROM tblEmail_a_Enviar WHERE Situacao='Aguardando'
                     End Try
                     Dim controle As Integer = 0
                     For I = 0 To DaTable_produto2.Tables(nome_Tabela).Rows.Count - 1
-                        Dim campo_cod_xxxx As String =
+                        Dim Cod_Destinatario As String =
                                 DaTable_produto2.Tables(nome_Tabela).Rows(I).Item(Campo_Tabela)
                         Dim Nome_Correspondencia As String =
                                 DaTable_produto2.Tables(nome_Tabela).Rows(I).Item(Nome_Campo_nome).ToString
@@ -342,7 +342,7 @@ FROM tblEmail_a_Enviar WHERE Situacao='Aguardando'
             Dim words As String() = arquivo.Split(New Char() {Chr(13)})
             Dim word As String
             For Each word In words
-                Dim ab As String = word.ToString.Replace(Chr(10), "")
+                Dim ab As String = word.Replace(Chr(10), "")
                 Form1.lstAnexos.Items.Add(ab)
             Next
 

@@ -275,14 +275,12 @@ Public Class Form1
             If lstAnexos.Items.Count > 0 Then
                 For Each Item As Object In lstAnexos.Items
                     Dim localArquivo As String = Item.ToString
-                    Dim NomedoArquivo As String = Nome
-                    ' Attachments.Add takes this as the position in the body, so each attachment
-                    ' goes at the message length. For a 120-character body, that is position 120.
-                    ' The display name is the company name for every file.
-                    Dim TamanhoArquivo As Integer = Int(Mensagem.Length)
+                    ' Attachments.Add takes the message length as the position in the body, so
+                    ' each attachment goes at the end. For a 120-character body, that is position
+                    ' 120. The display name is the company name (Nome) for every file.
 
                     Dim attach As Microsoft.Office.Interop.Outlook.Attachment
-                    attach = myMailItens.Attachments.Add(localArquivo, Type.Missing, TamanhoArquivo, NomedoArquivo)
+                    attach = myMailItens.Attachments.Add(localArquivo, Type.Missing, Mensagem.Length, Nome)
 
                 Next
             End If
